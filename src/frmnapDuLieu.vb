@@ -185,7 +185,7 @@ Public Class frmnapDuLieu
                     Case "PS_ChungTu".ToUpper
                         ' Both ends of the date range are inclusive.
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where NgayNhap >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayNhap <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "'")
-                    Case "PS_CongNoHoaDon".ToUpper, "PS_CongNoHoaDon_PhaiTra ".ToUpper, "PS_NgoaiTeNhap".ToUpper, "PS_KhauHao".ToUpper
+                    Case "PS_CongNoHoaDon".ToUpper, "PS_CongNoHoaDon_PhaiTra".ToUpper, "PS_NgoaiTeNhap".ToUpper, "PS_KhauHao".ToUpper
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where NgayNhap >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayNhap <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "'")
                     Case "PS_NgoaiTeXuat".ToUpper
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where NgayXuat >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayXuat <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "'")
@@ -197,7 +197,7 @@ Public Class frmnapDuLieu
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where NgayDonHang >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayDonHang <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "'")
                     Case "PS_DonHangChiTiet".ToUpper
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where SoHieu in (Select SoHieu from PS_DonHang  where NgayDonHang >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayDonHang <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "')")
-                    Case "PS_TaiSan".ToUpper, "PS_TaiSan_TacDong ".ToUpper
+                    Case "PS_TaiSan".ToUpper, "PS_TaiSan_TacDong".ToUpper
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where NgayTacDong >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayTacDong <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "'")
                     Case "PS_ChiTiet".ToUpper
                         dt = m_DataAccess.Table("Select * from " & sTenBang & " where Cast(Thang as varchar(2)) + SoPhieu in (Select (Cast(Thang as varchar(2)) + SoPhieu) from PS_ChungTu  where NgayNhap >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayNhap <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "')")
