@@ -13,8 +13,11 @@ Namespace Excel
     End Class
 
     Public Class Workbooks
+        ' Read through a FileStream, which here takes the program's paths written with "\".
         Public Function Open(ByVal Filename As String) As Workbook
-            Return New Workbook(New XLWorkbook(Filename))
+            Using s As New IO.FileStream(Filename, IO.FileMode.Open, IO.FileAccess.Read)
+                Return New Workbook(New XLWorkbook(s))
+            End Using
         End Function
     End Class
 
