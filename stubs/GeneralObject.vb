@@ -4,10 +4,7 @@
 Namespace GeneralObject
 
     Public Class TuDien
-        Private ReadOnly sNgonNgu As String
-
         Public Sub New(ByVal sThuMuc As String, ByVal sNgonNgu As String)
-            Me.sNgonNgu = sNgonNgu
         End Sub
 
         ' The program's texts are written in Vietnamese, so for "VN" they are given back as they are.
