@@ -1,10 +1,6 @@
 ' The form's jobs, driven through its controls and handlers as a user drives them.
 Public Class FormTests
 
-    Private Shared Function TenFile() As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".xml")
-    End Function
-
     ' March 2026, the given tables ticked, the file named, then Thực hiện.
     Private Shared Function Xuat(ByVal f As frmnapDuLieu, ByVal sFile As String, ByVal ParamArray sBang() As String) As List(Of String)
         f.dteXuatTuNgay.Value = #3/1/2026#
@@ -27,7 +23,7 @@ Public Class FormTests
         Dim f = MoForm()
         Them("PS_ChungTu", {3, "A", #3/2/2026#, "", ""}, {3, "B", #3/3/2026#, "", ""})
         Them("DM_KhoHang", {"K1"}, {"K2"})
-        Dim sFile = TenFile()
+        Dim sFile = TenTam(".xml")
         Xuat(f, sFile, "PS_ChungTu", "DM_KhoHang")
         f.Close()
         Dim g = MoForm()
@@ -61,7 +57,7 @@ Public Class FormTests
     <Fact> Public Sub XuatDuLieu_GhiBangVaThongTinDuLieuXuat()
         Dim f = MoForm()
         Them("PS_ChungTu", {3, "A", #3/5/2026#, Nothing, ""})
-        Dim sFile = TenFile()
+        Dim sFile = TenTam(".xml")
         Assert.Equal({"Hoàn tất"}, Xuat(f, sFile, "PS_ChungTu"))
         Dim ds As New DataSet
         ds.ReadXml(sFile)
@@ -75,7 +71,7 @@ Public Class FormTests
         Them("PS_ChiTiet", {0, 3, "A"}, {0, 4, "C"}, {0, 3, "B"})
         Them("PS_TaiSan_TacDong", {0, #3/31/2026#}, {0, #4/1/2026#})
         Them("DM_KhoHang", {"K1"}, {"K2"})
-        Dim sFile = TenFile()
+        Dim sFile = TenTam(".xml")
         Xuat(f, sFile, "PS_ChungTu", "PS_ChiTiet", "PS_TaiSan_TacDong", "DM_KhoHang")
         Dim ds As New DataSet
         ds.ReadXml(sFile)
@@ -100,7 +96,7 @@ Public Class FormTests
     <Fact> Public Sub BaoCaoXuat_SoDongCuaMoiBang()
         Dim f = MoForm()
         Them("DM_KhoHang", {"K1"}, {"K2"})
-        Xuat(f, TenFile(), "DM_KhoHang", "PS_ChungTu")
+        Xuat(f, TenTam(".xml"), "DM_KhoHang", "PS_ChungTu")
         Assert.Equal({"DM_KhoHang=2;PS_ChungTu=0"}, HopThoai(AddressOf f.btnBaoCaoXuat.PerformClick))
     End Sub
 

@@ -74,7 +74,7 @@ Public Class HamDungChungTests
     End Function
 
     <Fact> Public Sub MoFileExcel_MoFileCoSan()
-        Dim sThuMuc = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
+        Dim sThuMuc = Directory.CreateDirectory(TenTam()).FullName
         MoFileExcel(TaoMau(sThuMuc, {"VALUE", "A1", "x"}))
         Assert.ThrowsAny(Of Exception)(Sub() MoFileExcel(Path.Combine(sThuMuc, "khong.xlsx")))
     End Sub
@@ -82,7 +82,7 @@ Public Class HamDungChungTests
     ' The code copies the template to "C:\temp\": here that is the folder C:/temp below the
     ' working folder, and the template's path is written with "\" as the code cuts it there.
     <Fact> Public Sub TaoBaoCaoTuFileExcel_DienMoiLoaiBuoc()
-        Dim sThuMuc = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
+        Dim sThuMuc = Directory.CreateDirectory(TenTam()).FullName
         Environment.CurrentDirectory = sThuMuc
         Directory.CreateDirectory("C:/temp")
         Dim sMau = TaoMau(sThuMuc, {"VALUE", "A1", "Báo cáo"}, {"CUSTOMER", "B1", "TenCty"}, {"FUNCTION", "C1", "=""@DenNgay"""},

@@ -3,9 +3,14 @@
 
 Friend Module MoiTruong
 
+    ' A new name in the temp folder, ending in sDuoi.
+    Function TenTam(Optional ByVal sDuoi As String = "") As String
+        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & sDuoi)
+    End Function
+
     ' A database made from the stand-in schema, and a Config.ini beside the running exe that names it.
     Function TaoCSDL(Optional ByVal iNam As Integer = 2026) As String
-        Dim sDb = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".db")
+        Dim sDb = TenTam(".db")
         Call New DataAccess.DataOperation("database=" & sDb).Excecute(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
         File.WriteAllText(Path.Combine(Application.StartupPath, "Config.ini"), "SERVER=localhost" & vbLf & "DATABASE=" & sDb & vbLf & "NAMLAMVIEC=" & iNam & vbLf)
         Return sDb
@@ -71,7 +76,7 @@ Friend Module MoiTruong
     Function GhiFile(ByVal ParamArray bang() As DataTable) As String
         Dim ds As New DataSet
         ds.Tables.AddRange(bang)
-        Dim sFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".xml")
+        Dim sFile = TenTam(".xml")
         ds.WriteXml(sFile)
         Return sFile
     End Function
