@@ -395,6 +395,8 @@ Public Class frmnapDuLieu
                 child.Checked = False
             Next
         Next
+        tblBangBaoCaoDuLieuNhap.Rows.Clear()
+        sDanhSachBangTuXML = ""
         ' ThongTinDuLieuXuat has no tree node, so ChonBang returns False for it and it never
         ' becomes an importable table.
         For Each dt As DataTable In ds.Tables

@@ -119,6 +119,8 @@ Public Class FormTests
     <Fact> Public Sub BaoCaoNap_SoDongDaThem()
         Dim g = NapFileXuat()
         Assert.Equal({"DM_KhoHang=1;PS_ChungTu=2"}, HopThoai(AddressOf g.btnBaocao.PerformClick))
+        Nap(g, GhiFile(Bang("DM_KhoHang", "ID", {"K3"}, {"K4"})))
+        Assert.Equal({"DM_KhoHang=2"}, HopThoai(AddressOf g.btnBaocao.PerformClick))
     End Sub
 
     <Fact> Public Sub NapDuLieu_BoKhoaDaCo_BangTuTangThemMoiDong()
