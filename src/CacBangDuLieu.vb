@@ -32,11 +32,11 @@ Module CacBangDuLieu
     Public Const sPS_TaiSan As String = "PS_TaiSan"
     Public Const sPS_TonKho As String = "PS_TonKho"
     Public Const sPS_BaoGia As String = "PS_BaoGia"
-    Public Const sPS_BaoGiaChiTiet As String = "PS_BaoGiaChiTiet "
-    Public Const sPS_TaiSan_TacDong As String = "PS_TaiSan_TacDong "
-    Public Const sPS_ThanhToanHoaDon As String = "PS_ThanhToanHoaDon "
-    Public Const sPS_GiaThanh As String = "PS_GiaThanh "
-    Public Const sPS_CongNoHoaDon_PhaiTra As String = "PS_CongNoHoaDon_PhaiTra "
+    Public Const sPS_BaoGiaChiTiet As String = "PS_BaoGiaChiTiet"
+    Public Const sPS_TaiSan_TacDong As String = "PS_TaiSan_TacDong"
+    Public Const sPS_ThanhToanHoaDon As String = "PS_ThanhToanHoaDon"
+    Public Const sPS_GiaThanh As String = "PS_GiaThanh"
+    Public Const sPS_CongNoHoaDon_PhaiTra As String = "PS_CongNoHoaDon_PhaiTra"
 
     ''' <summary>
     ''' This table is never added to colDSTable, so loops over the list never reach it.
