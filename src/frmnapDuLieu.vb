@@ -89,7 +89,7 @@ Public Class frmnapDuLieu
     Private Function DuLieuDaCo(ByVal desTable As DataTable, ByRef souRow As DataRow) As Boolean
         Dim sIdentityCol As String = ""
         sIdentityCol = CType(CacBangDuLieu.colDSTable.Item(desTable.TableName), BangDuLieu).IdentityCol
-        Dim sWhere As String
+        Dim sWhere As String = ""
         If sIdentityCol.Length > 0 Then
             ' Truong hop cot tu tang -> gan gia tri cho cot tu tang trong bang nguon bang 0
             souRow.Item(sIdentityCol) = 0
