@@ -344,6 +344,8 @@ Public Class frmnapDuLieu
     Private Function TruyenDuLieuTuBang(ByVal sTable As String) As Integer
         Dim dt As New DataTable
         Dim iRowsCount As Integer = 0
+        ' The delete and the rows added are written in one transaction, so that an error keeps neither.
+        Dim ts As New Transactions.TransactionScope(Transactions.TransactionScopeOption.Required, New Transactions.TransactionOptions With {.IsolationLevel = Transactions.IsolationLevel.ReadCommitted, .Timeout = Transactions.TransactionManager.MaximumTimeout})
         Try
             If sTable.ToUpper = "PS_ChungTu".ToUpper Then
                 Dim trDL As DataRow = ds.Tables("ThongTinDuLieuXuat").Rows(0)
@@ -378,9 +380,13 @@ Public Class frmnapDuLieu
             ' Nothing is written to the database until every row of the file has been checked. The
             ' returned count only counts rows that were not already present.
             m_DataAccess.UpdateTable(dt, "Select * from " & sTable)
+            ts.Complete()
+            ts.Dispose()
             myPrg.Value = 0
         Catch ex As Exception
-            ' The message names the table. The count reached so far is still returned.
+            ts.Dispose()
+            iRowsCount = 0
+            ' The message names the table. Nothing of it was written, so 0 is returned.
             MsgBox(mTuDien.ChuyenDoi("Lổi truyền dữ liệu tại bảng ") & sTable & vbCr & ex.Message)
         End Try
         Return iRowsCount

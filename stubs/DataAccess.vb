@@ -16,9 +16,27 @@ Namespace DataAccess
             sKetNoi = "Data Source=" & sDatabase
         End Sub
 
+        ' Inside a TransactionScope every call runs on one connection, opened at the first call and
+        ' enlisted in the transaction, so that what the calls write is committed or rolled back as one.
+        Private cnGiaoDich As SqliteConnection
+
+        Private Function KetNoiGiaoDich() As SqliteConnection
+            Dim tx As Transactions.Transaction = Transactions.Transaction.Current
+            If tx Is Nothing Then Return Nothing
+            If cnGiaoDich Is Nothing Then
+                cnGiaoDich = New SqliteConnection(sKetNoi)
+                cnGiaoDich.Open()
+                AddHandler tx.TransactionCompleted, Sub()
+                                                        cnGiaoDich.Dispose()
+                                                        cnGiaoDich = Nothing
+                                                    End Sub
+            End If
+            Return cnGiaoDich
+        End Function
+
         Public Function Table(ByVal sSQL As String) As DataTable
             Dim dt As New DataTable
-            Using cn As New SqliteConnection(sKetNoi), da As New SqliteDataAdapter(ChuyenSQL(sSQL), cn)
+            Using cn As New SqliteConnection(sKetNoi), da As New SqliteDataAdapter(ChuyenSQL(sSQL), If(KetNoiGiaoDich(), cn))
                 da.Fill(dt)
             End Using
             Return dt
@@ -31,8 +49,8 @@ Namespace DataAccess
         End Function
 
         Public Sub Excecute(ByVal sSQL As String)
-            Using cn As New SqliteConnection(sKetNoi), cmd As New SqliteCommand(ChuyenSQL(sSQL), cn)
-                cn.Open()
+            Using cn As New SqliteConnection(sKetNoi), cmd As New SqliteCommand(ChuyenSQL(sSQL), If(KetNoiGiaoDich(), cn))
+                If cmd.Connection Is cn Then cn.Open()
                 cmd.ExecuteNonQuery()
             End Using
         End Sub
@@ -40,7 +58,7 @@ Namespace DataAccess
         ' Writes the rows added to dt into the table that sSelect reads. The command builder leaves
         ' an autoincrement column out of its INSERT, so the database numbers it.
         Public Sub UpdateTable(ByVal dt As DataTable, ByVal sSelect As String)
-            Using cn As New SqliteConnection(sKetNoi), da As New SqliteDataAdapter(ChuyenSQL(sSelect), cn), cb As New SqliteCommandBuilder(da)
+            Using cn As New SqliteConnection(sKetNoi), da As New SqliteDataAdapter(ChuyenSQL(sSelect), If(KetNoiGiaoDich(), cn)), cb As New SqliteCommandBuilder(da)
                 da.Update(dt)
             End Using
         End Sub

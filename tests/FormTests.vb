@@ -138,9 +138,12 @@ Public Class FormTests
         Dim g = MoForm()
         Them("PS_ChungTu", {3, "A", #3/10/2026#, "CTY01", "Công ty mẫu"}, {3, "Z", #3/31/2026#, "CTY01", "Công ty mẫu"},
              {3, "X", #3/11/2026#, "CTY02", "Khác"}, {4, "Y", #4/1/2026#, "CTY01", "Công ty mẫu"})
-        Dim sFile = GhiFile(Bang("PS_ChungTu", "Thang,SoPhieu,NgayNhap,MaCty,TenCty", {3, "A", "2026-03-10T00:00:00", "CTY01", "Công ty mẫu"}),
-                            Bang("ThongTinDuLieuXuat", "TuNgay,DenNgay,MaCty,TenCty", {"01/03/2026 00:00:00", "31/03/2026 00:00:00", "CTY01", "Công ty mẫu"}))
+        Dim ThongTin = Function() Bang("ThongTinDuLieuXuat", "TuNgay,DenNgay,MaCty,TenCty", {"01/03/2026 00:00:00", "31/03/2026 00:00:00", "CTY01", "Công ty mẫu"})
+        Dim sFile = GhiFile(Bang("PS_ChungTu", "Thang,SoPhieu,NgayNhap,MaCty,TenCty", {3, "A", "2026-03-10T00:00:00", "CTY01", "Công ty mẫu"}), ThongTin())
         Assert.Equal({"Hoàn tất"}, Nap(g, sFile))
+        Assert.Equal("A,X,Y", Cot("PS_ChungTu", "SoPhieu"))
+        ' A file whose vouchers the table can't take keeps the vouchers that the delete would replace.
+        Nap(g, GhiFile(Bang("PS_ChungTu", "Thang,SoPhieu,NgayNhap,MaCty,TenCty,GhiChu", {3, "B", "2026-03-12T00:00:00", "CTY01", "Công ty mẫu", "x"}), ThongTin()))
         Assert.Equal("A,X,Y", Cot("PS_ChungTu", "SoPhieu"))
     End Sub
 
