@@ -245,6 +245,7 @@ Public Class frmnapDuLieu
             ' columns from the file as strings.
             ds.WriteXml(Me.txtTenFileXuat.Text)
             prgXuat.Value() = 0
+            MessageBox.Show("Hoàn tất")
         Catch ex As Exception
             ThongBao(ex.Message.ToString, MsgBoxStyle.Critical, "Accounting System")
         End Try
@@ -257,7 +258,6 @@ Public Class frmnapDuLieu
         m_DataAccess.Excecute("Update PS_ChungTu set MaCty=(Select Top 1 MaCty from Sys_ThongTinKhachHang)  where MaCty is null or MaCty=''")
         m_DataAccess.Excecute("Update PS_ChungTu set TenCty=(Select Top 1 TenCty from Sys_ThongTinKhachHang)  where TenCty is null or TenCty=''")
         XuatDuLieuRaXML()
-        MessageBox.Show("Hoàn tất")
     End Sub
 
     Private Sub btnChonFileXuat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChonFileXuat.Click
@@ -306,7 +306,6 @@ Public Class frmnapDuLieu
         Try
             tblBangBaoCaoDuLieuXuat.Rows.Clear()
             NapDuLieuTuXML()
-            MessageBox.Show("Hoàn tất")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -322,6 +321,7 @@ Public Class frmnapDuLieu
                     tblBangBaoCaoDuLieuNhap.Select("TableID='" & sTable & "'")(0).Item("Quantity") = TruyenDuLieuTuBang(sTable)
                 End If
             Next
+            MessageBox.Show("Hoàn tất")
         Catch ex As Exception
             ThongBao(ex.Message.ToString, MsgBoxStyle.Critical, "Accounting System")
         End Try

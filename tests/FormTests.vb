@@ -90,7 +90,7 @@ Public Class FormTests
         Catch ex As Exception
             sLoi = ex.Message
         End Try
-        Assert.Equal({sLoi, "Hoàn tất"}, Xuat(f, "", "DM_KhoHang"))
+        Assert.Equal({sLoi}, Xuat(f, "", "DM_KhoHang"))
     End Sub
 
     <Fact> Public Sub BaoCaoXuat_SoDongCuaMoiBang()
