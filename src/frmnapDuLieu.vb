@@ -36,8 +36,8 @@ Public Class frmnapDuLieu
 
         ' Shifting today by NamlamViec - Now.Year years keeps the month and day but moves them
         ' into the working year. The range defaults to the first and last day of that month.
-        Me.dteXuatTuNgay.Value = mFunction.DauThang(Now.AddYears(0 - Now.Year + NamlamViec))
-        Me.dteXuatDenNgay.Value = mFunction.CuoiThang(Now.AddYears(0 - Now.Year + NamlamViec))
+        Me.dteXuatTuNgay.Value = mFunction.DauThang(Now.AddYears(NamlamViec - Now.Year))
+        Me.dteXuatDenNgay.Value = mFunction.CuoiThang(Now.AddYears(NamlamViec - Now.Year))
         ' colDSTable must be filled before the report structure and both trees, which read it.
         CacBangDuLieu.KhoiTaoDanhSachBang()
         KhoiTaoCauTrucBangBaoCao()
