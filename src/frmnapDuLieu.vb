@@ -204,7 +204,6 @@ Public Class frmnapDuLieu
                     Case Else
                         ' Tables with no date rule are exported whole, whatever the date range.
                         dt = m_DataAccess.Table("Select * from " & sTenBang)
-                        drDL = dt.NewRow
                         drDL = m_DataAccess.Row("Select Max(STT) as Max_STT from PS_ChiTiet where Cast(Thang as varchar(2)) + SoPhieu in (Select (Cast(Thang as varchar(2)) + SoPhieu) from PS_ChungTu  where NgayNhap >='" & mFunction.MDY(dteXuatTuNgay.Value.ToString) & "'  and NgayNhap <='" & mFunction.MDY(dteXuatDenNgay.Value.ToString) & "')")
                         STT = mFunction.SoNguyenLon(drDL.Item("Max_STT"))
                 End Select
@@ -234,7 +233,6 @@ Public Class frmnapDuLieu
 
             Dim drTT1 As DataRow = dtTT.NewRow
             drTT1.Item("TuNgay") = Me.dteXuatTuNgay.Value.ToString
-            drTT1.Item("DenNgay") = Me.dteXuatDenNgay.Value.ToString
             drTT1.Item("DenNgay") = Me.dteXuatDenNgay.Value.ToString
             drTT1.Item("MaCTy") = drTT.Item("MaCty")
             drTT1.Item("TenCty") = drTT.Item("TenCty")
