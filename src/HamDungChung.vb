@@ -162,10 +162,10 @@ Module HamDungChung
                             ' these same rows.
                             For j As Integer = 1 To myDataTable.Rows.Count - 1
                                 myRangeTemplate.Insert(Excel.XlInsertShiftDirection.xlShiftDown, True)
-                                myRangeTemplate.Copy(Type.Missing)
+                                myRangeTemplate.Copy()
                                 myRangeDestination = sWorksheetSourceCode.Rows(r1 + j - 1)
                                 myRangeDestination.Select()
-                                sWorksheetSourceCode.Paste(Type.Missing, Type.Missing)
+                                sWorksheetSourceCode.Paste()
                             Next
                         End If
                         i = 0

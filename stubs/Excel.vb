@@ -62,7 +62,7 @@ Namespace Excel
         End Sub
 
         ' Puts what the last Copy took into the range last selected on this sheet.
-        Public Sub Paste(Optional ByVal Destination As Object = Nothing, Optional ByVal Link As Object = Nothing)
+        Public Sub Paste()
             Excel.Range.DaChep.xl.CopyTo(Selection.xl)
         End Sub
 
@@ -116,7 +116,7 @@ Namespace Excel
             xl.InsertRowsAbove(xl.RowCount)
         End Sub
 
-        Public Sub Copy(Optional ByVal Destination As Object = Nothing)
+        Public Sub Copy()
             DaChep = Me
         End Sub
 
