@@ -245,7 +245,7 @@ Public Class frmnapDuLieu
             prgXuat.Value() = 0
             MessageBox.Show("Hoàn tất")
         Catch ex As Exception
-            ThongBao(ex.Message.ToString, MsgBoxStyle.Critical, "Accounting System")
+            ThongBao(ex.Message, MsgBoxStyle.Critical, "Accounting System")
         End Try
     End Sub
 
@@ -321,7 +321,7 @@ Public Class frmnapDuLieu
             Next
             MessageBox.Show("Hoàn tất")
         Catch ex As Exception
-            ThongBao(ex.Message.ToString, MsgBoxStyle.Critical, "Accounting System")
+            ThongBao(ex.Message, MsgBoxStyle.Critical, "Accounting System")
         End Try
     End Sub
 
