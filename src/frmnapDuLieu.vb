@@ -54,7 +54,7 @@ Public Class frmnapDuLieu
     ''' </summary>
     Private Sub Check(ByVal tvNode As TreeNode)
         Dim node As TreeNode
-        For Each node In tvNode.Nodes()
+        For Each node In tvNode.Nodes
             node.Checked = tvNode.Checked
             Check(node)
         Next
@@ -174,8 +174,8 @@ Public Class frmnapDuLieu
             ' A new DataSet is used so that tables from an earlier export or a loaded file are not
             ' written again.
             ds = New DataSet
-            prgXuat.Value() = 0
-            prgXuat.Maximum() = clBangDuLieu.Count()
+            prgXuat.Value = 0
+            prgXuat.Maximum = clBangDuLieu.Count
             Dim dt As DataTable
             Dim sTenBang As String
             Dim STT As Integer = 0
@@ -209,7 +209,7 @@ Public Class frmnapDuLieu
                 End Select
                 dt.TableName = sTenBang
                 ds.Tables.Add(dt)
-                prgXuat.Value() = prgXuat.Value() + 1
+                prgXuat.Value = prgXuat.Value + 1
                 ' Dien du lieu la bang bao cao
                 Dim drBaoCao As DataRow = tblBangBaoCaoDuLieuXuat.NewRow
                 Dim bangDL As BangDuLieu = CacBangDuLieu.colDSTable.Item(sTenBang)
@@ -242,7 +242,7 @@ Public Class frmnapDuLieu
             ' Without XmlWriteMode.WriteSchema the file holds data only. ReadXml then infers the
             ' columns from the file as strings.
             ds.WriteXml(Me.txtTenFileXuat.Text)
-            prgXuat.Value() = 0
+            prgXuat.Value = 0
             MessageBox.Show("Hoàn tất")
         Catch ex As Exception
             ThongBao(ex.Message, MsgBoxStyle.Critical, "Accounting System")
