@@ -26,7 +26,7 @@ Public Class frmnapDuLieu
         Application.Run(New frmnapDuLieu)
     End Sub
 
-    Private Sub frmXuatDuLieu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmnapDuLieu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The date ToString calls made during export and import use this short date pattern.
         ' TuNgay/DenNgay are therefore written in the file as dd/MM/yyyy followed by the time.
         Dim culture As New System.Globalization.CultureInfo(System.Globalization.CultureInfo.CurrentCulture.ToString)
