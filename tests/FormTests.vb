@@ -1,4 +1,4 @@
-' The form's jobs, driven through its controls and handlers as a user drives them.
+' What the form does, driven through its controls and handlers as a user drives them.
 Public Class FormTests
 
     ' March 2026, the given tables ticked, the file named, then Thực hiện.
